@@ -233,7 +233,7 @@ Public Class WADdlgBestMatch
             Me.pctObjectLogo.Image = Nothing
         End If
         Dim lToken As String = CStr(lItem.Tag)
-        Select Case WADsTokenSearch.getTokenTypeFromToken(lToken)
+        Select Case WADsTokenSearch.getTokenTypeFromXToken(lToken)
             Case WADsTokenSearch.EnumTokenType.COMMANDTYPE
                 Me.btnHelp.Enabled = True
             Case WADsTokenSearch.EnumTokenType.DPTYPE
@@ -255,7 +255,7 @@ Public Class WADdlgBestMatch
             Dim lToken As String = CStr(Me.lsvParameters.SelectedItems(0).Tag)
             ' The type is read from the full tag before it is reduced to the plain token sent to
             ' the documentation service.
-            Dim lTokenType As WADsTokenSearch.EnumTokenType = WADsTokenSearch.getTokenTypeFromToken(lToken)
+            Dim lTokenType As WADsTokenSearch.EnumTokenType = WADsTokenSearch.getTokenTypeFromXToken(lToken)
             lToken = WADsTokenSearch.getTokenFromXToken(lToken)
             Select Case lTokenType
                 Case WADsTokenSearch.EnumTokenType.KEYWORD
