@@ -294,8 +294,8 @@ Public Class WADsTokenSearch
     Friend Shared Function getTokenTypeFromXToken( _
         ByVal iXToken As String _
         ) As EnumTokenType
-        ' For an unknown X-token, the Nothing lookup converts to 0, which is PARAMETERNAME.
-        Return CType(smHshTokenToTokenType(getTokenFromXToken(iXToken)), EnumTokenType)
+        ' For an unknown X-token, the empty token is not found, and Nothing converts to 0, which is PARAMETERNAME.
+        Return CType(smHshTokenToTokenType(If(getTokenFromXToken(iXToken), String.Empty)), EnumTokenType)
     End Function
 
     Friend Shared Function getTokenTypeFromToken( _
