@@ -44,39 +44,37 @@ Friend Class WADsLooseMatch
 
             ' % is kept even though it is below '0', because it marks both ends of every entry and
             ' of the search word.
-            If c = Global.Microsoft.VisualBasic.ChrW(37) Then
+            If c = "%"c Then
                 'allow % char
-                c = Global.Microsoft.VisualBasic.ChrW(37)
-            ElseIf c = Global.Microsoft.VisualBasic.ChrW(95) Then
+            ElseIf c = "_"c Then
                 'allow _ char
-                c = Global.Microsoft.VisualBasic.ChrW(95)
-            ElseIf c < Global.Microsoft.VisualBasic.ChrW(48) Then
+            ElseIf c < "0"c Then
                 'block everything apart from numbers and letters
-                c = Global.Microsoft.VisualBasic.ChrW(32)
+                c = " "c
             Else
                 Dim ci As Integer = AscW(c)
                 Select Case ci
                     Case 196
-                        c = Global.Microsoft.VisualBasic.ChrW(228)
+                        c = ChrW(228)
                     Case 214
-                        c = Global.Microsoft.VisualBasic.ChrW(246)
+                        c = ChrW(246)
                     Case 220
-                        c = Global.Microsoft.VisualBasic.ChrW(252)
+                        c = ChrW(252)
                     Case 142
-                        c = Global.Microsoft.VisualBasic.ChrW(132)
+                        c = ChrW(132)
                     Case 153
-                        c = Global.Microsoft.VisualBasic.ChrW(148)
+                        c = ChrW(148)
                     Case 154
-                        c = Global.Microsoft.VisualBasic.ChrW(129)
+                        c = ChrW(129)
                 End Select
 
                 ' Only these symbols are blanked. Any other character at or above '0' passes
                 ' through unchanged.
-                If (c = Global.Microsoft.VisualBasic.ChrW(58) OrElse c = Global.Microsoft.VisualBasic.ChrW(59) OrElse _
-                    c = Global.Microsoft.VisualBasic.ChrW(60) OrElse c = Global.Microsoft.VisualBasic.ChrW(61) OrElse _
-                  c = Global.Microsoft.VisualBasic.ChrW(62) OrElse c = Global.Microsoft.VisualBasic.ChrW(63) OrElse _
-                  c = Global.Microsoft.VisualBasic.ChrW(91) OrElse c = Global.Microsoft.VisualBasic.ChrW(93)) Then
-                    c = Global.Microsoft.VisualBasic.ChrW(32)
+                If (c = ":"c OrElse c = ";"c OrElse _
+                    c = "<"c OrElse c = "="c OrElse _
+                  c = ">"c OrElse c = "?"c OrElse _
+                  c = "["c OrElse c = "]"c) Then
+                    c = " "c
                 End If
             End If
 
@@ -117,8 +115,8 @@ Friend Class WADsLooseMatch
             ' i.e. one that crosses a word end. It does not count toward MaxMatch. With NGramLen 2
             ' both tests read index 0, so nothing is ever skipped. With 5 the next start moves 3
             ' ahead.
-            If ((CurrNGram.ToCharArray()(NGramLen - 2) = Global.Microsoft.VisualBasic.ChrW(32)) AndAlso _
-               (CurrNGram.ToCharArray()(0) <> Global.Microsoft.VisualBasic.ChrW(32))) Then
+            If ((CurrNGram.Chars(NGramLen - 2) = " "c) AndAlso _
+               (CurrNGram.Chars(0) <> " "c)) Then
                 i = i + (NGramLen - 3)
             Else
                 ' Every n-gram tried raises the maximum, whether it is found or not.
@@ -170,13 +168,13 @@ Friend Class WADsLooseMatch
         Dim sNGL As Integer = 3
         ' Example: "%abcdef%" has 8 characters, so it uses 3-grams and 5-grams. Both passes add
         ' into the same position table.
-        Dim bNGL As Integer = CInt(IIf((SearchStrLen < 7), 2, 5))
+        Dim bNGL As Integer = If(SearchStrLen < 7, 2, 5)
 
         TextParaSmall = iValidTokens
         Dim TextParaLen As Integer = PrepareTheString(ConvStr, TextParaSmall)
         ' The leading blank makes Split yield an empty first field. Countword then returns word
         ' number + 1, and GetWord subtracts 1 to index the right word.
-        ConvStr = Global.Microsoft.VisualBasic.ChrW(32) & ConvStr
+        ConvStr = " " & ConvStr
 
         Dim MaxMatchBig As Integer
 
@@ -194,10 +192,6 @@ Friend Class WADsLooseMatch
             ' The overall score in thousandths is used only for tracing. Example: "%abc%" tries 3
             ' trigrams and 4 bigrams, so the maximum is 9 + 8 = 17.
             Dim MatchVal As Double = 1000 * (FoundNGramWSumSmall + FoundNGramWSumBig) / (MaxMatchSmall + MaxMatchBig)
-            Dim pMaxMatch As Double
-            If MatchVal > pMaxMatch Then
-                pMaxMatch = MatchVal
-            End If
             If MatchVal >= Threshold Then
 #If TRACE = 1 Then
                 Trace.Write("Match found: " & MatchVal & " - ParaMType: " & ConvStr)
@@ -230,7 +224,7 @@ Friend Class WADsLooseMatch
                         ' Integer weight, capped at 1000. Example: 17 of 17 gives 1000, and 8 of
                         ' 17 gives 470. The divisor is nonzero here because any entry means at
                         ' least one n-gram was tried.
-                        cWeight = CInt(Math.Min(iValue * 1000 \ (MaxMatchSmall + MaxMatchBig), 1000))
+                        cWeight = Math.Min(iValue * 1000 \ (MaxMatchSmall + MaxMatchBig), 1000)
                         ' Weights of 20 or less are dropped.
                         If cWeight > 20 Then
                             ' Entries are keyed by word text. The first weight seen for a text is
@@ -254,7 +248,7 @@ Friend Class WADsLooseMatch
 
     Private Shared Function GetWord(ByVal iStr As String, _
             ByVal ipos As Int32) As String
-        Return iStr.Split(Global.Microsoft.VisualBasic.ChrW(32))(ipos - 1)
+        Return iStr.Split(" "c)(ipos - 1)
     End Function
 
     Private Shared Function hshPositionToHshWords(ByVal str As String, ByVal hshposition As Hashtable) As Hashtable
@@ -272,7 +266,7 @@ Friend Class WADsLooseMatch
     ''' </summary>
     Private Shared Function Countword(ByVal str As String, _
         ByVal lk As Int32) As Int32
-        Return str.Substring(0, lk).Split(Global.Microsoft.VisualBasic.ChrW(32)).Length
+        Return str.Substring(0, lk).Split(" "c).Length
     End Function
 
 End Class
