@@ -167,11 +167,9 @@ Public Class WADsTokenSearch
 
         Dim lList As XmlNodeList = xmlTagListFile.SelectNodes("//bi:TAG", BINamespaceManager.xmlnsmgr)
         Dim lElement As XmlElement
-        Dim lcount As Int32 = 0
 
         pRestTagList = New ArrayList
         For Each lElement In lList
-            lcount = lcount + 1
             Dim iGenericName As String = lElement.GetAttribute("genericname")
             Dim ipName As String = lElement.GetAttribute("name")
 
@@ -191,7 +189,7 @@ Public Class WADsTokenSearch
                         pRestTagList.Add(lElement)
                         Continue For
                     End If
-                    Dim lSuccess As Boolean = Try2AddTag(ipName, ipName, EnumTokenType.PARAMETERNAME)
+                    Try2AddTag(ipName, ipName, EnumTokenType.PARAMETERNAME)
                 Case "command"
                     Dim lCommandGroupname As String = WADcMetadata.getMItem(ipName).Groupname
                     If lCommandGroupname.Equals("CGR_HIDDEN") Then
@@ -199,7 +197,7 @@ Public Class WADsTokenSearch
                         pRestTagList.Add(lElement)
                         Continue For
                     End If
-                    Dim lSuccess As Boolean = Try2AddTag(ipName, ipName, EnumTokenType.COMMANDTYPE)
+                    Try2AddTag(ipName, ipName, EnumTokenType.COMMANDTYPE)
                 Case "item"
                     Dim lCommandGroupname As String = WADcMetadata.getMItem(ipName).Groupname
                     If lCommandGroupname.Equals("CGR_HIDDEN") Then
@@ -207,7 +205,7 @@ Public Class WADsTokenSearch
                         pRestTagList.Add(lElement)
                         Continue For
                     End If
-                    Dim lSuccess As Boolean = Try2AddTag(ipName, ipName, EnumTokenType.ITEMTYPE)
+                    Try2AddTag(ipName, ipName, EnumTokenType.ITEMTYPE)
                 Case "data_provider"
                     Dim lDPGroupname As String = WADcMetadata.getMItem(ipName).Groupname
                     If lDPGroupname.Equals("CGR_HIDDEN") Then
@@ -215,14 +213,13 @@ Public Class WADsTokenSearch
                         pRestTagList.Add(lElement)
                         Continue For
                     End If
-                    Dim lSuccess As Boolean = Try2AddTag(ipName, ipName, EnumTokenType.DPTYPE)
+                    Try2AddTag(ipName, ipName, EnumTokenType.DPTYPE)
             End Select
         Next
 
         ' Keywords are added after the visible tags but before the deferred ones.
         lList = xmlTagListFile.SelectNodes("//bi:METATAG", BINamespaceManager.xmlnsmgr)
         For Each lElement In lList
-            lcount = lcount + 1
             Try2AddTag(lElement.GetAttribute("name"), _
                     lElement.GetAttribute("name"), _
                     EnumTokenType.KEYWORD)
@@ -316,7 +313,7 @@ Public Class WADsTokenSearch
 
         Dim lBestmatchDlg As New WADdlgBestMatch
         lBestmatchDlg.Init(iQuest, iResultArray, iREsultWeights, iThreshhold)
-        Dim lReturn As DialogResult = WADDialogStarter.ShowDialog(CType(lBestmatchDlg, Form), iPArentForm)
+        Dim lReturn As DialogResult = WADDialogStarter.ShowDialog(lBestmatchDlg, iPArentForm)
 
         If lReturn = DialogResult.OK Then
             Return lBestmatchDlg.ResultXParam
@@ -355,7 +352,7 @@ Public Class WADsTokenSearch
         If lResult.Count > 0 Then
             ' Returns the top weight from 0 to 1000 as a whole number. The result is 0 when no
             ' word scores above 20.
-            Return CInt(CDbl(lResultHash.Item(CType(lResult(0), String))))
+            Return CInt(lResultHash.Item(lResult(0)))
         End If
         Return 0
     End Function
