@@ -107,7 +107,7 @@ Public Class WADdlgBestMatch
             SubItems.Add(New ListViewSubItem(Me, tmpCaption))
 
             'the quality
-            Dim lQual As Integer = CInt(iWeight.ToString())
+            Dim lQual As Integer = CInt(iWeight)
             SubItems.Add(New ListViewSubItem(Me, CStr(lQual) & "%"))
 
             'the description text
@@ -125,7 +125,7 @@ Public Class WADdlgBestMatch
     ''' <remarks>
     ''' Translates the buttons and column headers and clears the object info
     ''' </remarks>
-    Private Sub WADxBestMatch_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub WADdlgBestMatch_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
  
         'translate buttons
         Me.btnCorrect.Text = WADR3Text.WADText("834", "Change")
