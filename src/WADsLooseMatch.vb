@@ -262,11 +262,11 @@ Friend Class WADsLooseMatch
     End Function
 
     ''' <summary>
-    ''' Counts the blank-separated fields before position lk.
+    ''' Counts the blank-separated fields before position ipos.
     ''' </summary>
     Private Shared Function Countword(ByVal str As String, _
-        ByVal lk As Int32) As Int32
-        Return str.Substring(0, lk).Split(" "c).Length
+        ByVal ipos As Int32) As Int32
+        Return str.Substring(0, ipos).Split(" "c).Length
     End Function
 
 End Class

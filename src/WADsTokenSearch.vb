@@ -305,15 +305,15 @@ Public Class WADsTokenSearch
     Private Shared Function PromptRequestUser( _
                 ByVal iQuest As String, _
                 ByVal iResultArray As ArrayList, _
-                ByVal iREsultWeights As Hashtable, _
+                ByVal iResultWeights As Hashtable, _
                 ByVal iThreshhold As Int32, _
-                ByVal iPArentForm As Form, _
+                ByVal iParentForm As Form, _
                 ByRef iIgnoreAll As Boolean _
                 ) As String
 
         Dim lBestmatchDlg As New WADdlgBestMatch
-        lBestmatchDlg.Init(iQuest, iResultArray, iREsultWeights, iThreshhold)
-        Dim lReturn As DialogResult = WADDialogStarter.ShowDialog(lBestmatchDlg, iPArentForm)
+        lBestmatchDlg.Init(iQuest, iResultArray, iResultWeights, iThreshhold)
+        Dim lReturn As DialogResult = WADDialogStarter.ShowDialog(lBestmatchDlg, iParentForm)
 
         If lReturn = DialogResult.OK Then
             Return lBestmatchDlg.ResultXParam
